@@ -1,0 +1,3 @@
+CREATE TABLE QueuedResets (QueueID INTEGER PRIMARY KEY, PasswordID INTEGER NOT NULL, Title TEXT, UserName TEXT, UserID TEXT NOT NULL, QueuedAt DATETIME NOT NULL);
+CREATE TABLE QueuedResetAuditing (AuditID INTEGER PRIMARY KEY, AuditDate DATETIME NOT NULL, UserID TEXT, PasswordID INTEGER, Description TEXT);
+CREATE TABLE GridSettings (GridName TEXT NOT NULL, ScreenResolution TEXT NOT NULL, PageSize INTEGER NOT NULL, PRIMARY KEY (GridName, ScreenResolution));
