@@ -128,7 +128,7 @@ Public Class QueuedPasswordResetsTests
         Page.PostBack(button)
         Assert.Contains("Late reset", Page.Html)
         Assert.Contains("Late audit", Page.Html)
-        Assert.Contains("RefreshGrid();", Page.Html)
+        Assert.Contains("<![CDATA[" & vbLf & "RefreshGrid();", Page.Html)
     End Sub
 
 End Class
