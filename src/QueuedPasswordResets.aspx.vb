@@ -64,8 +64,7 @@ Partial Class passwords_shared_queuedpasswordresets
         ' The combo goes back to its placeholder so picking the same action again still raises
         ' SelectedIndexChanged.
         GridActionsComboBox.SelectedValue = "Grid Layout Actions..."
-        Dim sb As String = "displayPopupMessage('Grid Settings Successfully Saved.');"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", sb.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", "displayPopupMessage('Grid Settings Successfully Saved.');", True)
     End Sub
 
     Protected Sub GridActionsComboBox2_SelectedIndexChanged(sender As Object, e As RadComboBoxSelectedIndexChangedEventArgs) Handles GridActionsComboBox2.SelectedIndexChanged
@@ -82,8 +81,7 @@ Partial Class passwords_shared_queuedpasswordresets
         RadGrid2.CurrentPageIndex = 0
         RadGrid2.Rebind()
         GridActionsComboBox2.SelectedValue = "Grid Layout Actions..."
-        Dim sb As String = "displayPopupMessage('Grid Settings Successfully Saved.');"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", sb.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", "displayPopupMessage('Grid Settings Successfully Saved.');", True)
     End Sub
 
     Protected Sub RadMenu1_ItemClick(ByVal sender As Object, ByVal e As Telerik.Web.UI.RadMenuEventArgs)
@@ -160,16 +158,14 @@ Partial Class passwords_shared_queuedpasswordresets
         QueuedResetsGrid.Rebind()
         Get_RadGrid2_Data()
         RadGrid2.Rebind()
-        Dim sb As String = "RefreshGrid();"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", sb.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", "RefreshGrid();", True)
     End Sub
 
     Private Sub RefreshQueuedResetsButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RefreshQueuedResetsButton.Click
         QueuedResetsGrid.Rebind()
         Get_RadGrid2_Data()
         RadGrid2.Rebind()
-        Dim sb As String = "RefreshGrid();"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", sb.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "runJavaScript", "RefreshGrid();", True)
     End Sub
 
 End Class
