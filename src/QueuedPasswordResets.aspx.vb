@@ -87,7 +87,7 @@ Partial Class passwords_shared_queuedpasswordresets
     Protected Sub RadMenu1_ItemClick(ByVal sender As Object, ByVal e As Telerik.Web.UI.RadMenuEventArgs)
         ' Menu values hold fields joined by "¿": part 0 is the filter text and part 1 the queue
         ' ID, so a delete needs at least two parts.
-        Dim value() As String = e.Item.Value.ToString.Split("¿"c)
+        Dim value() As String = e.Item.Value.Split("¿"c)
         Select Case e.Item.Text
             Case "Delete From Queue"
                 ResetTask.DeleteFromQueue(CInt(value(1)))
